@@ -1,0 +1,349 @@
+using System;
+using System.Runtime.InteropServices;
+using System.Runtime.CompilerServices;
+using System.Security.Permissions;
+
+namespace DGWAVEEDITLib {
+    /// <summary>
+    /// The source interface list is a null-separated string ending in a double null, which is the
+    /// format ComSourceInterfaces expects.
+    /// </summary>
+    [ClassInterface(ClassInterfaceType.None), Guid("232419A7-ED0B-4AF3-A9AE-FD15E0881C17"), ComSourceInterfaces("DGWAVEEDITLib._DDGWaveEditEvents\0\0"), ComImport, TypeLibType(TypeLibTypeFlags.FControl | TypeLibTypeFlags.FLicensed | TypeLibTypeFlags.FCanCreate)]
+    public class DGWaveEditClass : _DDGWaveEdit, DGWaveEdit, _DDGWaveEditEvents_Event {
+        /// <summary>
+        /// With PreserveSig, the int results are returned as the control produced them rather than
+        /// being turned into exceptions, so callers must check them.
+        /// </summary>
+        [DispId(27), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern int Close();
+        [DispId(28), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern int Load([In, MarshalAs(UnmanagedType.BStr)] string sFileName, [In] int lFormat);
+        [DispId(29), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern int NewFile([In] int lChannels, [In] int lSamplesPerSec, [In] int lBitsPerSample);
+        [DispId(30), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern int Play();
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(0x1f)]
+        public virtual extern int Stop();
+        [DispId(0x20), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern int Pause();
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(0x21)]
+        public virtual extern int Continue();
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(0x22)]
+        public virtual extern int Save();
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(0x23)]
+        public virtual extern int SaveAs([In, MarshalAs(UnmanagedType.BStr)] string sFileName, [In] int lFormat);
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(0x24)]
+        public virtual extern int PanLeft();
+        [DispId(0x25), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern int PanRight();
+        [DispId(0x26), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern int Record([In] float fMaxTime);
+        [DispId(0x27), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern int ZoomIn();
+        [DispId(40), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern int ZoomOut();
+        [DispId(0x29), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern void Delete();
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(0x2a)]
+        public virtual extern int DeSelect();
+        [DispId(0x2b), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern int Cut();
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(0x2c)]
+        public virtual extern int Copy();
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(0x2d)]
+        public virtual extern int Paste();
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(0x2e)]
+        public virtual extern int Undo();
+        [DispId(0x2f), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern float SamplesToTime([In] int lSample);
+        [DispId(0x30), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern int TimeToSample([In] float fTime);
+        [DispId(0x31), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern int SelectAll();
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(50)]
+        public virtual extern void ScrollTo([In] int lPos);
+        [DispId(0x33), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern void FxAmplify([In] float fGain);
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(0x34)]
+        public virtual extern void FxFadeIn();
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(0x35)]
+        public virtual extern void FxFadeOut();
+        [DispId(0x36), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern void FxInsertSilence([In] float fTime);
+        [DispId(0x37), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern void FxInvert();
+        [DispId(0x38), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern void FxLowPassFilter([In] float fFCut);
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(0x39)]
+        public virtual extern void FxHighPassFilter([In] float fFCut);
+        [DispId(0x3a), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern void FxSilence();
+        [DispId(0x3b), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern void FxEcho([In] float fDelay, [In] float fDecay);
+        [DispId(60), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern void FxReverse();
+        [DispId(0x3d), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern void FxBandPassFilter([In] float fFLow, [In] float fFHigh);
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(0x3e)]
+        public virtual extern void FxBandStopFilter([In] float fFLow, [In] float fFHigh);
+        [DispId(0x3f), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern int ManualSelect([In] double selectstart, [In] double SelectEnd);
+        [DispId(0x40), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern void FxBassBoost([In] float fFrequency, [In] float fGain);
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(0x41)]
+        public virtual extern void FxNoiseRemoval([In] bool bGetProfile, [In] bool bLevel);
+        /// <summary>
+        /// -552 is the standard dispatch ID for an ActiveX control's About box.
+        /// </summary>
+        [DispId(-552), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern void AboutBox();
+    }
+
+    [ClassInterface(ClassInterfaceType.None), TypeLibType(TypeLibTypeFlags.FHidden)]
+    public sealed class _DDGWaveEditEvents_SinkHelper : _DDGWaveEditEvents {
+        public _DDGWaveEditEvents_ChangeMouseEventHandler m_ChangeMouseDelegate;
+        public _DDGWaveEditEvents_ChangePlayerEventHandler m_ChangePlayerDelegate;
+        public _DDGWaveEditEvents_ChangeViewEventHandler m_ChangeViewDelegate;
+        public _DDGWaveEditEvents_ProgressEventHandler m_ProgressDelegate;
+        public int m_dwCookie;
+
+        /// <summary>
+        /// Each of these callbacks is invoked by the control through the event interface. A null
+        /// delegate means this helper serves a different event, so the call is a no-op.
+        /// </summary>
+        public void ChangeMouse(int a) {
+            if (this.m_ChangeMouseDelegate != null) {
+                this.m_ChangeMouseDelegate(a);
+            }
+        }
+
+        public void ChangePlayer() {
+            if (this.m_ChangePlayerDelegate != null) {
+                this.m_ChangePlayerDelegate();
+            }
+        }
+
+        public void ChangeView() {
+            if (this.m_ChangeViewDelegate != null) {
+                this.m_ChangeViewDelegate();
+            }
+        }
+
+        public void Progress(float a) {
+            if (this.m_ProgressDelegate != null) {
+                this.m_ProgressDelegate(a);
+            }
+        }
+        /// <summary>
+        /// All delegates start null and the cookie starts at 0. The provider fills in exactly one
+        /// delegate and the cookie returned by Advise.
+        /// </summary>
+        internal _DDGWaveEditEvents_SinkHelper() {
+            this.m_dwCookie = 0;
+            this.m_ChangeMouseDelegate = null;
+            this.m_ChangePlayerDelegate = null;
+            this.m_ChangeViewDelegate = null;
+            this.m_ProgressDelegate = null;
+        }
+    }
+
+    /// <summary>
+    /// This class bridges .NET event add/remove to COM connection points. The sink list and
+    /// connection point are created lazily and dropped when the list becomes empty.
+    /// </summary>
+    internal sealed class _DDGWaveEditEvents_EventProvider : _DDGWaveEditEvents_Event, IDisposable {
+        // Fields
+        private System.Runtime.InteropServices.ComTypes.IConnectionPointContainer m_ConnectionPointContainer;
+        private System.Collections.ArrayList m_aEventSinkHelpers;
+        private System.Runtime.InteropServices.ComTypes.IConnectionPoint m_ConnectionPoint;
+        // Methods
+
+        private void Init() {
+            // Init creates the sink list and finds the connection point together. The add_ methods
+            // rely on the list existing whenever m_ConnectionPoint is non-null.
+            System.Runtime.InteropServices.ComTypes.IConnectionPoint ppCP = null;
+            Guid riid = new Guid(new byte[] { 
+                0xf4, 0x40, 0xbc, 170, 0x81, 0xac, 0, 0x4b, 0xac, 0x49, 0x9a, 0x5f, 0x93, 0x72, 0x73, 0xd4
+             });
+            // The riid built above names the outgoing event interface. The container hands back
+            // the connection point that sinks are advised on.
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out ppCP);
+            this.m_ConnectionPoint = ppCP;
+            this.m_aEventSinkHelpers = new System.Collections.ArrayList();
+        }
+
+        public void add_ChangeMouse(_DDGWaveEditEvents_ChangeMouseEventHandler eventSink) {
+            // Locking on the provider serializes all add and remove calls. They share
+            // m_ConnectionPoint and m_aEventSinkHelpers, and the remove path can set both to null.
+            lock (this) {
+                // The connection point is looked up on first subscription rather than in the
+                // constructor, and again after the last handler was removed.
+                if (this.m_ConnectionPoint == null) {
+                    this.Init();
+                }
+                _DDGWaveEditEvents_SinkHelper element = new _DDGWaveEditEvents_SinkHelper();
+                int pdwCookie = 0;
+                // Every add_ call advises a separate sink helper, so the control keeps one
+                // connection per registered handler and calls each of them independently.
+                this.m_ConnectionPoint.Advise(element, out pdwCookie);
+                // The cookie is stored on the helper because the matching remove_ call needs it
+                // for Unadvise.
+                element.m_dwCookie = pdwCookie;
+                // Only one delegate field is set on each helper. The null checks in the helper's
+                // callbacks make it ignore the other three events, which still reach it through
+                // the same connection.
+                element.m_ChangeMouseDelegate = eventSink;
+                this.m_aEventSinkHelpers.Add(element);
+            }
+        }
+
+        public void remove_ChangeMouse(_DDGWaveEditEvents_ChangeMouseEventHandler eventSink) {
+            lock (this) {
+                if (this.m_aEventSinkHelpers != null) {
+                    int num2 = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < num2; i++) {
+                        _DDGWaveEditEvents_SinkHelper helper = (_DDGWaveEditEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if ((helper.m_ChangeMouseDelegate != null) && helper.m_ChangeMouseDelegate.Equals(eventSink)) {
+                            this.m_aEventSinkHelpers.RemoveAt(i);
+                            // The cookie saved at Advise time is the only key for this connection.
+                            // Passing another helper's cookie would detach the wrong sink.
+                            this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                            // num2 was read before RemoveAt, so a value of 1 or less means the
+                            // removed helper was the last one. The connection point is then
+                            // released and both fields are cleared, so the next add_ call runs
+                            // Init again.
+                            if (num2 <= 1) {
+                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                this.m_ConnectionPoint = null;
+                                this.m_aEventSinkHelpers = null;
+                            }
+                            // Only the first helper holding an equal delegate is removed. A
+                            // handler added twice needs two remove calls, one per advised sink.
+                            break;
+                        }
+                    }
+                }
+            }
+        }
+
+        public void add_ChangePlayer(_DDGWaveEditEvents_ChangePlayerEventHandler eventSink) {
+            lock (this) {
+                if (this.m_ConnectionPoint == null) {
+                    this.Init();
+                }
+                _DDGWaveEditEvents_SinkHelper element = new _DDGWaveEditEvents_SinkHelper();
+                int pdwCookie = 0;
+                this.m_ConnectionPoint.Advise(element, out pdwCookie);
+                element.m_dwCookie = pdwCookie;
+                element.m_ChangePlayerDelegate = eventSink;
+                this.m_aEventSinkHelpers.Add(element);
+            }
+        }
+
+        public void remove_ChangePlayer(_DDGWaveEditEvents_ChangePlayerEventHandler eventSink) {
+            lock (this) {
+                if (this.m_aEventSinkHelpers != null) {
+                    int num2 = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < num2; i++) {
+                        _DDGWaveEditEvents_SinkHelper helper = (_DDGWaveEditEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if ((helper.m_ChangePlayerDelegate != null) && helper.m_ChangePlayerDelegate.Equals(eventSink)) {
+                            this.m_aEventSinkHelpers.RemoveAt(i);
+                            this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                            if (num2 <= 1) {
+                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                this.m_ConnectionPoint = null;
+                                this.m_aEventSinkHelpers = null;
+                            }
+                            break;
+                        }
+                    }
+                }
+            }
+        }
+
+        public void add_ChangeView(_DDGWaveEditEvents_ChangeViewEventHandler eventSink) {
+            lock (this) {
+                if (this.m_ConnectionPoint == null) {
+                    this.Init();
+                }
+                _DDGWaveEditEvents_SinkHelper element = new _DDGWaveEditEvents_SinkHelper();
+                int pdwCookie = 0;
+                this.m_ConnectionPoint.Advise(element, out pdwCookie);
+                element.m_dwCookie = pdwCookie;
+                element.m_ChangeViewDelegate = eventSink;
+                this.m_aEventSinkHelpers.Add(element);
+            }
+        }
+
+        public void remove_ChangeView(_DDGWaveEditEvents_ChangeViewEventHandler eventSink) {
+            lock (this) {
+                if (this.m_aEventSinkHelpers != null) {
+                    int num2 = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < num2; i++) {
+                        _DDGWaveEditEvents_SinkHelper helper = (_DDGWaveEditEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if ((helper.m_ChangeViewDelegate != null) && helper.m_ChangeViewDelegate.Equals(eventSink)) {
+                            this.m_aEventSinkHelpers.RemoveAt(i);
+                            this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                            if (num2 <= 1) {
+                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                this.m_ConnectionPoint = null;
+                                this.m_aEventSinkHelpers = null;
+                            }
+                            break;
+                        }
+                    }
+                }
+            }
+        }
+
+        public void add_Progress(_DDGWaveEditEvents_ProgressEventHandler eventSink) {
+            lock (this) {
+                if (this.m_ConnectionPoint == null) {
+                    this.Init();
+                }
+                _DDGWaveEditEvents_SinkHelper element = new _DDGWaveEditEvents_SinkHelper();
+                int pdwCookie = 0;
+                this.m_ConnectionPoint.Advise(element, out pdwCookie);
+                element.m_dwCookie = pdwCookie;
+                element.m_ProgressDelegate = eventSink;
+                this.m_aEventSinkHelpers.Add(element);
+            }
+        }
+
+        public void remove_Progress(_DDGWaveEditEvents_ProgressEventHandler eventSink) {
+            lock (this) {
+                if (this.m_aEventSinkHelpers != null) {
+                    int num2 = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < num2; i++) {
+                        _DDGWaveEditEvents_SinkHelper helper = (_DDGWaveEditEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if ((helper.m_ProgressDelegate != null) && helper.m_ProgressDelegate.Equals(eventSink)) {
+                            this.m_aEventSinkHelpers.RemoveAt(i);
+                            this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                            if (num2 <= 1) {
+                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                this.m_ConnectionPoint = null;
+                                this.m_aEventSinkHelpers = null;
+                            }
+                            break;
+                        }
+                    }
+                }
+            }
+        }
+        /// <summary>
+        /// The cast throws InvalidCastException if the control object does not implement
+        /// IConnectionPointContainer. Nothing else is queried until a handler is added.
+        /// </summary>
+        public _DDGWaveEditEvents_EventProvider(object container) {
+            this.m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)container;
+        }
+
+        /// <summary>
+        /// Dispose only suppresses finalization. Advised sinks stay connected until their handlers
+        /// are removed through the remove_ methods.
+        /// </summary>
+        public void Dispose() {
+            GC.SuppressFinalize(this);
+        }
+    }
+}
