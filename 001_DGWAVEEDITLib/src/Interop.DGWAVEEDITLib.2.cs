@@ -37,6 +37,61 @@ namespace DGWAVEEDITLib
   [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
   public interface _DDGWaveEdit
   {
+    [DispId(1)]
+    string Key { get; set; }
+    [DispId(2)]
+    int BitsPerSample { get; set; }
+    [DispId(3)]
+    int Channels { get; set; }
+    [DispId(4)]
+    int SamplesPerSec { get; set; }
+    [DispId(5)]
+    float PanFactor { get; set; }
+    [DispId(6)]
+    float ZoomFactor { get; set; }
+    [DispId(7)]
+    int WaveLength { get; set; }
+    [DispId(8)]
+    string FileName { get; set; }
+    [DispId(9)]
+    int Format { get; set; }
+    [DispId(10)]
+    [ComAliasName("stdole.OLE_COLOR")]
+    uint BackColor { get; set; }
+    [DispId(11)]
+    [ComAliasName("stdole.OLE_COLOR")]
+    uint WaveColor { get; set; }
+    [DispId(12)]
+    [ComAliasName("stdole.OLE_COLOR")]
+    uint CursorColor { get; set; }
+    [DispId(13)]
+    int Top { get; set; }
+    [DispId(14)]
+    int Left { get; set; }
+    [DispId(15)]
+    int Width { get; set; }
+    [DispId(16)]
+    int Height { get; set; }
+    [DispId(17)]
+    float Zoom { get; set; }
+    [DispId(18)]
+    int CursorPos { get; set; }
+    [DispId(19)]
+    int SelectBegin { get; set; }
+    [DispId(20)]
+    int SelectEnd { get; set; }
+    [DispId(21)]
+    int ViewBegin { get; set; }
+    [DispId(22)]
+    int ViewEnd { get; set; }
+    [DispId(23)]
+    int PlayerStatus { get; set; }
+    [DispId(24)]
+    bool PlayLoop { get; set; }
+    [DispId(25)]
+    float PlayTime { get; set; }
+    [DispId(26)]
+    float RecordTime { get; set; }
     /// <summary>
     /// PreserveSig hands back the control's raw int result instead of turning a failure HRESULT
     /// into an exception, so callers must check the return value themselves.
@@ -168,6 +223,33 @@ namespace DGWAVEEDITLib
     [PreserveSig]
     [DispId(-552)]
     void AboutBox();
+  }
+
+  /// <summary>
+  /// The coclass interface: the control's default interface together with its events.
+  /// </summary>
+  [ComImport]
+  [Guid("91816B5F-4A5B-45DF-B0B1-F12D8A41A07C")]
+  [CoClass(typeof(DGWaveEditClass))]
+  public interface DGWaveEdit : _DDGWaveEdit, _DDGWaveEditEvents_Event
+  {
+  }
+
+  /// <summary>
+  /// The event accessors of _DDGWaveEditEvents, one add and one remove per event.
+  /// </summary>
+  [ComVisible(false)]
+  [TypeLibType(TypeLibTypeFlags.FHidden)]
+  public interface _DDGWaveEditEvents_Event
+  {
+    void add_ChangeMouse(_DDGWaveEditEvents_ChangeMouseEventHandler eventSink);
+    void remove_ChangeMouse(_DDGWaveEditEvents_ChangeMouseEventHandler eventSink);
+    void add_ChangePlayer(_DDGWaveEditEvents_ChangePlayerEventHandler eventSink);
+    void remove_ChangePlayer(_DDGWaveEditEvents_ChangePlayerEventHandler eventSink);
+    void add_ChangeView(_DDGWaveEditEvents_ChangeViewEventHandler eventSink);
+    void remove_ChangeView(_DDGWaveEditEvents_ChangeViewEventHandler eventSink);
+    void add_Progress(_DDGWaveEditEvents_ProgressEventHandler eventSink);
+    void remove_Progress(_DDGWaveEditEvents_ProgressEventHandler eventSink);
   }
 
   /// <summary>

@@ -97,6 +97,74 @@ namespace DGWAVEEDITLib {
         /// </summary>
         [DispId(-552), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
         public virtual extern void AboutBox();
+        [DispId(1)]
+        public virtual extern string Key { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(2)]
+        public virtual extern int BitsPerSample { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(3)]
+        public virtual extern int Channels { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(4)]
+        public virtual extern int SamplesPerSec { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(5)]
+        public virtual extern float PanFactor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(6)]
+        public virtual extern float ZoomFactor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(7)]
+        public virtual extern int WaveLength { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(8)]
+        public virtual extern string FileName { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(9)]
+        public virtual extern int Format { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(10)]
+        public virtual extern uint BackColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(11)]
+        public virtual extern uint WaveColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(12)]
+        public virtual extern uint CursorColor { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(13)]
+        public virtual extern int Top { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(14)]
+        public virtual extern int Left { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(15)]
+        public virtual extern int Width { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(16)]
+        public virtual extern int Height { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(17)]
+        public virtual extern float Zoom { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(18)]
+        public virtual extern int CursorPos { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(19)]
+        public virtual extern int SelectBegin { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(20)]
+        public virtual extern int SelectEnd { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(21)]
+        public virtual extern int ViewBegin { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(22)]
+        public virtual extern int ViewEnd { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(23)]
+        public virtual extern int PlayerStatus { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(24)]
+        public virtual extern bool PlayLoop { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(25)]
+        public virtual extern float PlayTime { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(26)]
+        public virtual extern float RecordTime { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern void add_ChangeMouse([In] _DDGWaveEditEvents_ChangeMouseEventHandler eventSink);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern void remove_ChangeMouse([In] _DDGWaveEditEvents_ChangeMouseEventHandler eventSink);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern void add_ChangePlayer([In] _DDGWaveEditEvents_ChangePlayerEventHandler eventSink);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern void remove_ChangePlayer([In] _DDGWaveEditEvents_ChangePlayerEventHandler eventSink);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern void add_ChangeView([In] _DDGWaveEditEvents_ChangeViewEventHandler eventSink);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern void remove_ChangeView([In] _DDGWaveEditEvents_ChangeViewEventHandler eventSink);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern void add_Progress([In] _DDGWaveEditEvents_ProgressEventHandler eventSink);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern void remove_Progress([In] _DDGWaveEditEvents_ProgressEventHandler eventSink);
     }
 
     [ClassInterface(ClassInterfaceType.None), TypeLibType(TypeLibTypeFlags.FHidden)]

@@ -9,7 +9,7 @@ Public Class Main
 
     Dim dir As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
 
-    Dim frmProgress As Form2
+    Dim frmProgress As New Form2
     Dim mDoAudio As Boolean
 
 
@@ -115,7 +115,7 @@ Public Class Main
 
             shot.DrawImage(img2, (img.Width - img2.Width) \ 2, img.Height \ 2 - img2.Height \ 2)
 
-            img.Save(dir & "\ReverseIt\reg\" & textCount.Text & ".bmp")
+            img.Save(Path.Combine(dir, "ReverseIt", "reg", textCount.Text & ".bmp"))
 
             ofs.Close()
 
@@ -144,7 +144,8 @@ Public Class Main
             Dim isFamily As Boolean = My.Computer.FileSystem.FileExists(file & "100000.bmp")
 
             If isFamily Then
-                My.Computer.FileSystem.DeleteFile(file & "100000.bmp",
+                ' Mono's My.Computer.FileSystem.DeleteFile takes the file for a folder; this one does not.
+                Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(file & "100000.bmp",
                                    Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs,
                                    Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
             End If
@@ -159,7 +160,8 @@ Public Class Main
     End Sub
 
     Private Sub Main_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Application.Exit()
+        ' Exit raises FormClosing again under Mono; that nested call must not exit once more.
+        If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -194,7 +196,7 @@ Public Class Main
         For Each strFile In files
             ' Items are bare profile names. RenderVideo rebuilds the .prx path from them, so both
             ' must use the same folder and extension.
-            cboWMVProfiles.Items.Add(strFile.Replace(strDirectory, "").Replace(".prx", ""))
+            cboWMVProfiles.Items.Add(Path.GetFileNameWithoutExtension(strFile))
         Next
 
         Dim i As Integer
@@ -335,10 +337,10 @@ Public Class Main
 
         AxVideoEdit1.InitControl()
 
-        ' Frames are added in the order GetFiles returns them. The six-digit names match capture
-        ' order only when they are listed by name.
+        ' Frames are added in name order, which is capture order for the six-digit names.
+        Array.Sort(files, Function(a, b) String.CompareOrdinal(a.Name, b.Name))
         For Each file In files
-            AxVideoEdit1.AddVideo(strPath & file.ToString, 0, avRate, 2)
+            AxVideoEdit1.AddVideo(strPath & file.Name, 0, avRate, 2)
         Next
 
         If ckAudio.Checked Then
