@@ -12,7 +12,7 @@ Public Class ProfileEditor
         Text = "Profile Editor"
         ClientSize = New Drawing.Size(400, 240)
         Profiles.Dock = DockStyle.Fill
-        For Each file As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.prx")
+        For Each file As String In Directory.GetFiles(Path.GetDirectoryName(GetType(ProfileEditor).Assembly.Location), "*.prx")
             Profiles.Items.Add(Path.GetFileName(file))
         Next
         Controls.Add(Profiles)
