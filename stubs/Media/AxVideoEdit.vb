@@ -119,7 +119,7 @@ Namespace AxVIDEOEDITLib
         ''' </summary>
         Public Function Save2Wave(ByVal strFile As String, ByVal iChannels As Integer, ByVal iSampleRate As Integer, ByVal iBytesPerSample As Integer) As Boolean
             Try
-                FFmpeg.Run("ffmpeg", SoundInput() & " -map 0:a:0 -map_metadata -1 -flags +bitexact -ac " & iChannels & " -ar " & iSampleRate &
+                FFmpeg.Run("ffmpeg", SoundInput() & " -map 0:a:0 -map_metadata -1 -fflags +bitexact -flags +bitexact -ac " & iChannels & " -ar " & iSampleRate &
                     " -c:a " & If(iBytesPerSample = 1, "pcm_u8", "pcm_s" & (8 * iBytesPerSample) & "le") & " -f wav -y " & FFmpeg.Arg(strFile))
             Catch ex As IOException
                 Return False
