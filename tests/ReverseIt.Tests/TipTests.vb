@@ -24,6 +24,8 @@ Public Class TipTests
         Application.DoEvents()
         Assert.IsTrue(tip.IsDisposed)
         Assert.IsTrue(Forms.Main.Visible)
+        Assert.AreEqual({"ReverseIt 640x480"}, Forms.Main.cboWMVProfiles.Items.Cast(Of String).ToArray())
+        Assert.That(Forms.Main.codecList.Items.Count, [Is].GreaterThan(0))
     End Sub
 
     <Test>
