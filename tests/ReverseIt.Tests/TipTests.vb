@@ -3,15 +3,20 @@ Public Class TipTests
 
     <Test>
     Public Sub TipsStepFromTheCountSettingAndWrapAfterFive()
-        ReverseIt.My.MySettings.Default.cnt = 4
+        Dim tips() As String = {
+            "For instructional videos go to the help menu.",
+            "It is best to only reverse small clips.",
+            "Be patient, this is the most complicated procedure.",
+            "If you want the audio reversed, check the Reverse Audio box.",
+            "Adding sound effects will greatly enhance a fail."}
+        ReverseIt.My.MySettings.Default.cnt = 0
         Dim tip As New ReverseIt.Tip()
         tip.Show()
-        Assert.AreEqual("Adding sound effects will greatly enhance a fail.", tip.TextBox1.Text)
-        tip.btnNext.PerformClick()
-        Assert.AreEqual("For instructional videos go to the help menu.", tip.TextBox1.Text)
-        tip.btnNext.PerformClick()
-        Assert.AreEqual("It is best to only reverse small clips.", tip.TextBox1.Text)
-        Assert.AreEqual(2, ReverseIt.My.MySettings.Default.cnt)
+        For shown As Integer = 1 To 6
+            Assert.AreEqual(tips((shown - 1) Mod 5), tip.TextBox1.Text)
+            Assert.AreEqual((shown - 1) Mod 5 + 1, ReverseIt.My.MySettings.Default.cnt)
+            tip.btnNext.PerformClick()
+        Next
         tip.Dispose()
     End Sub
 

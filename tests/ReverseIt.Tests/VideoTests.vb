@@ -76,7 +76,6 @@ Public Class VideoTests
     End Function
 
     Private Sub Open()
-        Dim started As Boolean = False
         Answer(Sub() main.btnOpen.PerformClick(), Function() main.textFile.Text = clip AndAlso Not main.bgrGetAudio.IsBusy, main.OpenFileDialog1, clip)
         Assert.AreEqual("Status: Loading Video", main.lblStatus.Text)
     End Sub
