@@ -7,13 +7,15 @@ Public Class MenuTests
     <Test>
     Public Sub TheStartShowsTipUntilItIsTurnedOff()
         Dim start As New ReverseIt.My.MyApplication()
-        Dim create As Reflection.MethodInfo = start.GetType().GetMethod("OnCreateMainForm", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim create As Reflection.MethodInfo = start.GetType().GetMethod("OnCreateMainForm", hidden)
+        Dim mainForm As Reflection.PropertyInfo = start.GetType().GetProperty("MainForm", hidden)
         ReverseIt.My.MySettings.Default.Tip = False
         create.Invoke(start, Nothing)
-        Assert.AreSame(Forms.Tip, start.GetType().GetProperty("MainForm", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(start))
+        Assert.AreSame(Forms.Tip, mainForm.GetValue(start))
         ReverseIt.My.MySettings.Default.Tip = True
         create.Invoke(start, Nothing)
-        Assert.AreSame(Forms.Main, start.GetType().GetProperty("MainForm", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(start))
+        Assert.AreSame(Forms.Main, mainForm.GetValue(start))
         ReverseIt.My.MySettings.Default.Tip = False
     End Sub
 
