@@ -407,10 +407,20 @@ namespace DGWAVEEDITLib {
         }
 
         /// <summary>
-        /// Dispose only suppresses finalization. Advised sinks stay connected until their handlers
-        /// are removed through the remove_ methods.
+        /// Dispose unadvises every sink still connected and releases the connection point, so the
+        /// control stops calling handlers that were never removed.
         /// </summary>
         public void Dispose() {
+            lock (this) {
+                if (this.m_ConnectionPoint != null) {
+                    foreach (_DDGWaveEditEvents_SinkHelper helper in this.m_aEventSinkHelpers) {
+                        this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                    }
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                    this.m_ConnectionPoint = null;
+                    this.m_aEventSinkHelpers = null;
+                }
+            }
             GC.SuppressFinalize(this);
         }
     }

@@ -151,7 +151,7 @@ The_Error:
 	End Structure
 
 	Private Declare Function CreatePipe Lib "kernel32" (ByRef phReadPipe As Integer, ByRef phWritePipe As Integer, ByRef lpPipeAttributes As SECURITY_ATTRIBUTES, ByVal nSize As Integer) As Integer
-	Private Declare Function ReadFile Lib "kernel32" (ByVal hFile As Integer, ByVal lpBuffer As String, ByVal nNumberOfBytesToRead As Integer, ByRef lpNumberOfBytesRead As Integer, ByVal lpOverlapped As Long) As Integer
+	Private Declare Function ReadFile Lib "kernel32" (ByVal hFile As Integer, ByVal lpBuffer As String, ByVal nNumberOfBytesToRead As Integer, ByRef lpNumberOfBytesRead As Integer, ByVal lpOverlapped As Integer) As Integer
 	Private Declare Function GetShortPathName Lib "kernel32" Alias "GetShortPathNameA" (ByVal lpszLongPath As String, ByVal lpszShortPath As String, ByVal cchBuffer As Integer) As Integer
 	Private Declare Function CreateProcessA Lib "kernel32" (ByVal lpApplicationName As Integer, ByVal lpCommandLine As String, ByRef lpProcessAttributes As SECURITY_ATTRIBUTES, ByRef lpThreadAttributes As SECURITY_ATTRIBUTES, ByVal bInheritHandles As Integer, ByVal dwCreationFlags As Integer, ByVal lpEnvironment As Integer, ByVal lpCurrentDirectory As Integer, ByRef lpStartupInfo As STARTUPINFO, ByRef lpProcessInformation As PROCESS_INFORMATION) As Integer
 
@@ -183,7 +183,13 @@ The_Error:
 		i = CreateProcessA(0, mCommand, SecurityAtt, SecurityAtt, 1, &H20, 0, 0, StartInfo, ProcessInfo)
 
 
-		If i <> 1 Then Exit Sub
+		If i <> 1 Then
+			' Without a child, neither pipe end is wanted, and the caller hears why nothing runs.
+			Call CloseHandle(ReadHandle)
+			Call CloseHandle(WriteHandle)
+			RaiseEvent ErrorEvent("Unable to start Conversion.dll")
+			Exit Sub
+		End If
 
 		' The parent's copy of the write end must be closed here. Only then does ReadFile fail
 		' when the child exits, which is how the timer detects the end of the run. If it stays

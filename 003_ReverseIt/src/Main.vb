@@ -11,6 +11,7 @@ Public Class Main
 
     Dim frmProgress As New Form2
     Dim mDoAudio As Boolean
+    Dim mAudioReversed As Boolean
 
 
     Private Sub btnReverse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReverse.Click
@@ -64,7 +65,7 @@ Public Class Main
 
             mSeconds = mSeconds - Timer1.Interval
 
-            Seconds = CDec(mSeconds)
+            Seconds = CDec(mSeconds / 1000)
 
             textFile.Text = OpenFileDialog1.FileName
             lblStatus.Text = "Status: Loading Video"
@@ -72,6 +73,7 @@ Public Class Main
             bgrGetAudio.RunWorkerAsync()
 
             mDoAudio = True
+            mAudioReversed = False
 
         End If
 
@@ -103,21 +105,25 @@ Public Class Main
         ' picks its folder by it, so both must change with the titles.
         If Me.Text = "ReverseIt Media Software -- Trial Version" Then
 
-            Dim ofs As New System.IO.FileStream(file & textCount.Text & ".bmp", IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
+            Using ofs As New System.IO.FileStream(file & textCount.Text & ".bmp", IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
 
-            img = New Bitmap(ofs)
+                img = New Bitmap(ofs)
 
-            ' The stamp is a quarter of the frame's width and height, drawn centred. For a 640x480
-            ' frame it is 160x120, drawn at (240,180).
-            img2 = New Bitmap(My.Resources.demo, CInt(img.Width / 4), CInt(img.Height / 4))
+                ' The stamp is a quarter of the frame's width and height, drawn centred. For a 640x480
+                ' frame it is 160x120, drawn at (240,180).
+                img2 = New Bitmap(My.Resources.demo, CInt(img.Width / 4), CInt(img.Height / 4))
 
-            shot = System.Drawing.Graphics.FromImage(img)
+                shot = System.Drawing.Graphics.FromImage(img)
 
-            shot.DrawImage(img2, (img.Width - img2.Width) \ 2, img.Height \ 2 - img2.Height \ 2)
+                shot.DrawImage(img2, (img.Width - img2.Width) \ 2, img.Height \ 2 - img2.Height \ 2)
 
-            img.Save(Path.Combine(dir, "ReverseIt", "reg", textCount.Text & ".bmp"))
+                img.Save(Path.Combine(dir, "ReverseIt", "reg", textCount.Text & ".bmp"))
 
-            ofs.Close()
+                shot.Dispose()
+                img2.Dispose()
+                img.Dispose()
+                ofs.Close()
+            End Using
 
         End If
 
@@ -426,7 +432,8 @@ Public Class Main
         ' render. mDoAudio is True only after Open and False after ReverseIt, which separates the
         ' two cases.
         If mDoAudio Then
-            If ckAudio.Checked Then
+            If ckAudio.Checked And Not mAudioReversed Then
+                mAudioReversed = True
                 bgrReverseAudio.RunWorkerAsync()
             End If
         End If
@@ -456,8 +463,9 @@ Public Class Main
             Exit Sub
         End If
 
-        If ckAudio.Checked Then
-            ' RunWorkerAsync throws InvalidOperationException if the worker is still busy.
+        ' temp.wav is reversed once per Open; a reversal underway or done is not started again.
+        If ckAudio.Checked And Not mAudioReversed Then
+            mAudioReversed = True
             bgrReverseAudio.RunWorkerAsync()
         End If
 

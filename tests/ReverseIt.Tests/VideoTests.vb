@@ -90,6 +90,8 @@ Public Class VideoTests
         Dim output As String = Path.Combine(Path.GetTempPath(), "reverseit-out.wmv")
         main.ckAudio.Checked = True
         Open()
+        Dim seconds As Decimal = GetType(ReverseIt.Main).GetField("Seconds", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(main)
+        Assert.That(seconds, [Is].InRange(0.9D, 1D), "the first frame is grabbed one step before the clip's end")
         WaitUntil(Function() done)
         Assert.IsEmpty(Render(output))
 
@@ -114,7 +116,13 @@ Public Class VideoTests
         WaitUntil(Function() File.Exists(wave))
         Dim before() As Byte = File.ReadAllBytes(wave)
         main.ckAudio.Checked = True
+        ' Ticked again while the worker is busy, and again once it is done: the sound is reversed once.
+        main.ckAudio.Checked = False
+        main.ckAudio.Checked = True
         WaitUntil(Function() done)
+        main.ckAudio.Checked = False
+        main.ckAudio.Checked = True
+        Assert.IsFalse(main.bgrReverseAudio.IsBusy)
         Dim after() As Byte = File.ReadAllBytes(wave)
         Assert.AreEqual(before.Length, after.Length)
         Dim data As Integer = before.Length - BitConverter.ToInt32(before, 40)
