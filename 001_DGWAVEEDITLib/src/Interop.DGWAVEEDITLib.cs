@@ -179,9 +179,9 @@ namespace DGWAVEEDITLib {
         /// Each of these callbacks is invoked by the control through the event interface. A null
         /// delegate means this helper serves a different event, so the call is a no-op.
         /// </summary>
-        public void ChangeMouse(int a) {
+        public void ChangeMouse(int lSample) {
             if (this.m_ChangeMouseDelegate != null) {
-                this.m_ChangeMouseDelegate(a);
+                this.m_ChangeMouseDelegate(lSample);
             }
         }
 
@@ -197,9 +197,9 @@ namespace DGWAVEEDITLib {
             }
         }
 
-        public void Progress(float a) {
+        public void Progress(float fPercent) {
             if (this.m_ProgressDelegate != null) {
-                this.m_ProgressDelegate(a);
+                this.m_ProgressDelegate(fPercent);
             }
         }
         /// <summary>
@@ -230,10 +230,8 @@ namespace DGWAVEEDITLib {
             // Init creates the sink list and finds the connection point together. The add_ methods
             // rely on the list existing whenever m_ConnectionPoint is non-null.
             System.Runtime.InteropServices.ComTypes.IConnectionPoint ppCP = null;
-            Guid riid = new Guid(new byte[] { 
-                0xf4, 0x40, 0xbc, 170, 0x81, 0xac, 0, 0x4b, 0xac, 0x49, 0x9a, 0x5f, 0x93, 0x72, 0x73, 0xd4
-             });
-            // The riid built above names the outgoing event interface. The container hands back
+            Guid riid = typeof(_DDGWaveEditEvents).GUID;
+            // The riid above names the outgoing event interface. The container hands back
             // the connection point that sinks are advised on.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out ppCP);
             this.m_ConnectionPoint = ppCP;
@@ -268,19 +266,19 @@ namespace DGWAVEEDITLib {
         public void remove_ChangeMouse(_DDGWaveEditEvents_ChangeMouseEventHandler eventSink) {
             lock (this) {
                 if (this.m_aEventSinkHelpers != null) {
-                    int num2 = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num2; i++) {
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++) {
                         _DDGWaveEditEvents_SinkHelper helper = (_DDGWaveEditEvents_SinkHelper)this.m_aEventSinkHelpers[i];
                         if ((helper.m_ChangeMouseDelegate != null) && helper.m_ChangeMouseDelegate.Equals(eventSink)) {
                             this.m_aEventSinkHelpers.RemoveAt(i);
                             // The cookie saved at Advise time is the only key for this connection.
                             // Passing another helper's cookie would detach the wrong sink.
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                            // num2 was read before RemoveAt, so a value of 1 or less means the
+                            // count was read before RemoveAt, so a value of 1 or less means the
                             // removed helper was the last one. The connection point is then
                             // released and both fields are cleared, so the next add_ call runs
                             // Init again.
-                            if (num2 <= 1) {
+                            if (count <= 1) {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
@@ -311,13 +309,13 @@ namespace DGWAVEEDITLib {
         public void remove_ChangePlayer(_DDGWaveEditEvents_ChangePlayerEventHandler eventSink) {
             lock (this) {
                 if (this.m_aEventSinkHelpers != null) {
-                    int num2 = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num2; i++) {
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++) {
                         _DDGWaveEditEvents_SinkHelper helper = (_DDGWaveEditEvents_SinkHelper)this.m_aEventSinkHelpers[i];
                         if ((helper.m_ChangePlayerDelegate != null) && helper.m_ChangePlayerDelegate.Equals(eventSink)) {
                             this.m_aEventSinkHelpers.RemoveAt(i);
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                            if (num2 <= 1) {
+                            if (count <= 1) {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
@@ -346,13 +344,13 @@ namespace DGWAVEEDITLib {
         public void remove_ChangeView(_DDGWaveEditEvents_ChangeViewEventHandler eventSink) {
             lock (this) {
                 if (this.m_aEventSinkHelpers != null) {
-                    int num2 = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num2; i++) {
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++) {
                         _DDGWaveEditEvents_SinkHelper helper = (_DDGWaveEditEvents_SinkHelper)this.m_aEventSinkHelpers[i];
                         if ((helper.m_ChangeViewDelegate != null) && helper.m_ChangeViewDelegate.Equals(eventSink)) {
                             this.m_aEventSinkHelpers.RemoveAt(i);
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                            if (num2 <= 1) {
+                            if (count <= 1) {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
@@ -381,13 +379,13 @@ namespace DGWAVEEDITLib {
         public void remove_Progress(_DDGWaveEditEvents_ProgressEventHandler eventSink) {
             lock (this) {
                 if (this.m_aEventSinkHelpers != null) {
-                    int num2 = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num2; i++) {
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++) {
                         _DDGWaveEditEvents_SinkHelper helper = (_DDGWaveEditEvents_SinkHelper)this.m_aEventSinkHelpers[i];
                         if ((helper.m_ProgressDelegate != null) && helper.m_ProgressDelegate.Equals(eventSink)) {
                             this.m_aEventSinkHelpers.RemoveAt(i);
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                            if (num2 <= 1) {
+                            if (count <= 1) {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
