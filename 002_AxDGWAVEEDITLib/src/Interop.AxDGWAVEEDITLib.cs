@@ -672,8 +672,7 @@ namespace AxDGWAVEEDITLib
             // The int result is passed through unchanged. This wrapper never inspects it, so any
             // success or failure code must be checked by the caller. The same applies to every
             // other int-returning method.
-            int returnValue = this.ocx.ZoomIn();
-            return returnValue;
+            return this.ocx.ZoomIn();
         }
         
         public virtual int ZoomOut()
@@ -682,8 +681,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("ZoomOut", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.ZoomOut();
-            return returnValue;
+            return this.ocx.ZoomOut();
         }
         
         public virtual void Delete()
@@ -701,8 +699,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("DeSelect", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.DeSelect();
-            return returnValue;
+            return this.ocx.DeSelect();
         }
         
         public virtual int Cut()
@@ -711,8 +708,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("Cut", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.Cut();
-            return returnValue;
+            return this.ocx.Cut();
         }
         
         public virtual int Copy()
@@ -721,8 +717,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("Copy", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.Copy();
-            return returnValue;
+            return this.ocx.Copy();
         }
         
         public virtual int Paste()
@@ -731,8 +726,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("Paste", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.Paste();
-            return returnValue;
+            return this.ocx.Paste();
         }
         
         public virtual int Undo()
@@ -741,8 +735,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("Undo", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.Undo();
-            return returnValue;
+            return this.ocx.Undo();
         }
         
         public virtual float SamplesToTime(int lSample)
@@ -751,10 +744,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("SamplesToTime", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            // The explicit cast fixes the public return type at float, whatever numeric type the
-            // interface method returns.
-            float returnValue = ((float)(this.ocx.SamplesToTime(lSample)));
-            return returnValue;
+            return this.ocx.SamplesToTime(lSample);
         }
         
         public virtual int TimeToSample(float fTime)
@@ -763,8 +753,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("TimeToSample", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.TimeToSample(fTime);
-            return returnValue;
+            return this.ocx.TimeToSample(fTime);
         }
         
         public virtual int SelectAll()
@@ -773,8 +762,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("SelectAll", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.SelectAll();
-            return returnValue;
+            return this.ocx.SelectAll();
         }
         
         public virtual void ScrollTo(int lPos)
@@ -906,8 +894,7 @@ namespace AxDGWAVEEDITLib
             }
             // The bounds here are double and reach the control as given, unlike SelectBegin and
             // SelectEnd, which are int.
-            int returnValue = this.ocx.ManualSelect(selectstart, selectEnd);
-            return returnValue;
+            return this.ocx.ManualSelect(selectstart, selectEnd);
         }
         
         public virtual void FxBassBoost(float fFrequency, float fGain)
@@ -945,8 +932,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("Close", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.Close();
-            return returnValue;
+            return this.ocx.Close();
         }
         
         public virtual int Load(string sFileName, int lFormat)
@@ -957,8 +943,7 @@ namespace AxDGWAVEEDITLib
             }
             // The file name and format code reach the control untouched. No path or format check
             // happens in this wrapper.
-            int returnValue = this.ocx.Load(sFileName, lFormat);
-            return returnValue;
+            return this.ocx.Load(sFileName, lFormat);
         }
         
         public virtual int NewFile(int lChannels, int lSamplesPerSec, int lBitsPerSample)
@@ -970,8 +955,7 @@ namespace AxDGWAVEEDITLib
             // The argument order is channels, rate, bits, which differs from the DispId order of
             // the matching properties. All three are int, so a swap compiles silently. For stereo
             // at 44100 samples per second and 16 bits, the call is NewFile(2, 44100, 16).
-            int returnValue = this.ocx.NewFile(lChannels, lSamplesPerSec, lBitsPerSample);
-            return returnValue;
+            return this.ocx.NewFile(lChannels, lSamplesPerSec, lBitsPerSample);
         }
         
         public virtual int Play()
@@ -980,8 +964,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("Play", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.Play();
-            return returnValue;
+            return this.ocx.Play();
         }
         
         public virtual int Stop()
@@ -990,8 +973,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("Stop", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.Stop();
-            return returnValue;
+            return this.ocx.Stop();
         }
         
         public virtual int Pause()
@@ -1000,8 +982,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("Pause", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.Pause();
-            return returnValue;
+            return this.ocx.Pause();
         }
         
         public virtual int Continue()
@@ -1010,8 +991,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("Continue", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.Continue();
-            return returnValue;
+            return this.ocx.Continue();
         }
         
         public virtual int Save()
@@ -1020,8 +1000,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("Save", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.Save();
-            return returnValue;
+            return this.ocx.Save();
         }
         
         public virtual int SaveAs(string sFileName, int lFormat)
@@ -1031,8 +1010,7 @@ namespace AxDGWAVEEDITLib
                 throw new AxHost.InvalidActiveXStateException("SaveAs", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
             // As with Load, the name and format code are forwarded without any check here.
-            int returnValue = this.ocx.SaveAs(sFileName, lFormat);
-            return returnValue;
+            return this.ocx.SaveAs(sFileName, lFormat);
         }
         
         public virtual int PanLeft()
@@ -1041,8 +1019,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("PanLeft", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.PanLeft();
-            return returnValue;
+            return this.ocx.PanLeft();
         }
         
         public virtual int PanRight()
@@ -1051,8 +1028,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("PanRight", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.PanRight();
-            return returnValue;
+            return this.ocx.PanRight();
         }
         
         public virtual int Record(float fMaxTime)
@@ -1061,8 +1037,7 @@ namespace AxDGWAVEEDITLib
             {
                 throw new AxHost.InvalidActiveXStateException("Record", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            int returnValue = this.ocx.Record(fMaxTime);
-            return returnValue;
+            return this.ocx.Record(fMaxTime);
         }
         
         protected override void CreateSink()
