@@ -21,7 +21,7 @@ Public Class Main
         Dim folder As String = dir & "\ReverseIt\temp\"
 
         ' Frames left from an earlier run are removed so they are not rendered with this one. Both
-        ' folders must exist, which Form1_Load ensures.
+        ' folders must exist, which Main_Load ensures.
         For Each file In Directory.GetFiles(folder)
             System.IO.File.Delete(file)
         Next
@@ -81,7 +81,7 @@ Public Class Main
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
-        Dim file As String
+        Dim folder As String
         Dim img As Bitmap
         Dim img2 As Bitmap
 
@@ -93,19 +93,19 @@ Public Class Main
             Exit Sub
         End If
 
-        file = dir & "\ReverseIt\temp\"
+        folder = dir & "\ReverseIt\temp\"
 
         ' Each tick grabs one 640x480 frame, stepping back from the end of the clip. Names come
         ' from the hidden counter, which starts at 100000, so later (earlier-in-clip) frames get
         ' larger six-digit names.
-        md.WriteBitmapBits(CDbl(Seconds), 640, 480, file & textCount.Text & ".bmp")
+        md.WriteBitmapBits(CDbl(Seconds), 640, 480, folder & textCount.Text & ".bmp")
 
 
-        ' This title string, set in Form1_Load, is the only trial test here; RenderVideo also
+        ' This title string, set in Main_Load, is the only trial test here; RenderVideo also
         ' picks its folder by it, so both must change with the titles.
         If Me.Text = "ReverseIt Media Software -- Trial Version" Then
 
-            Using ofs As New System.IO.FileStream(file & textCount.Text & ".bmp", IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
+            Using ofs As New System.IO.FileStream(folder & textCount.Text & ".bmp", IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
 
                 img = New Bitmap(ofs)
 
@@ -147,11 +147,11 @@ Public Class Main
             Timer1.Stop()
 
             ' The first frame written, named 100000, is removed from temp before rendering.
-            Dim isFamily As Boolean = My.Computer.FileSystem.FileExists(file & "100000.bmp")
+            Dim firstFrameExists As Boolean = My.Computer.FileSystem.FileExists(folder & "100000.bmp")
 
-            If isFamily Then
+            If firstFrameExists Then
                 ' Mono's My.Computer.FileSystem.DeleteFile takes the file for a folder; this one does not.
-                Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(file & "100000.bmp",
+                Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(folder & "100000.bmp",
                                    Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs,
                                    Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
             End If
@@ -170,7 +170,7 @@ Public Class Main
         If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         AxVideoEdit1.LicenseKey = "YOUR_VIDEOEDIT_LICENSE_KEY"
 
@@ -381,7 +381,7 @@ Public Class Main
     End Sub
 
 
-    Private Sub optoutputwmv_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optoutputwmv8.CheckedChanged
+    Private Sub optoutputwmv8_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optoutputwmv8.CheckedChanged
 
         ' Both radio handlers keep exactly one profile list enabled, matching the format
         ' RenderVideo will use.
