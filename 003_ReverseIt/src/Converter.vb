@@ -8,7 +8,7 @@ Imports System.Runtime.InteropServices
 ''' conversion finishes.
 ''' </summary>
 Friend Class Converter
-	Private Declare Function OpenProcess Lib "kernel32.dll" (ByVal dwDesiredAccessas As Integer, ByVal bInheritHandle As Integer, ByVal dwProcId As Integer) As Integer
+	Private Declare Function OpenProcess Lib "kernel32.dll" (ByVal dwDesiredAccess As Integer, ByVal bInheritHandle As Integer, ByVal dwProcId As Integer) As Integer
 	Private Declare Function TerminateProcess Lib "kernel32.dll" (ByVal hProcess As Integer, ByVal uExitCode As Integer) As Integer
 	Private Declare Function CreateToolhelpSnapshot Lib "kernel32.dll"  Alias "CreateToolhelp32Snapshot"(ByVal lFlags As Integer, ByRef lProcessID As Integer) As Integer
 	Private Declare Function ProcessFirst Lib "kernel32.dll"  Alias "Process32First"(ByVal hSnapshot As Integer, ByRef uProcess As PROCESSENTRY32) As Integer
@@ -35,7 +35,7 @@ Friend Class Converter
 	Private Sub CloseAVCLib(ByRef myName As String)
 		On Error GoTo The_Error
 
-		Dim lPid As Integer
+		Dim hProcess As Integer
 		Dim pCharPos As Short
 		Dim pVariant As Boolean
 		Dim pShortname As String
@@ -67,9 +67,9 @@ Friend Class Converter
 				pVariant = True
 				lCounter = lCounter + 1
 				' Access 1 is PROCESS_TERMINATE, which is all TerminateProcess needs.
-				lPid = OpenProcess(1, -1, uProcess.th32ProcessID)
-				lTerminated = TerminateProcess(lPid, 0)
-				Call CloseHandle(lPid)
+				hProcess = OpenProcess(1, -1, uProcess.th32ProcessID)
+				lTerminated = TerminateProcess(hProcess, 0)
+				Call CloseHandle(hProcess)
 			End If
 			lResult = ProcessNext(hSnapshot, uProcess)
 		Loop
